@@ -1,0 +1,10 @@
+Module Globals
+
+    Function Log(sEntry As String, Color As Color)
+        ' Colour is set before appending so the new entry takes it.
+        frmMain.txtLog.SelectionColor = Color
+        Call frmMain.txtLog.AppendText(vbNewLine & TimeValue(Now) & ": " & sEntry)
+        Return True
+    End Function
+
+End Module
