@@ -1,0 +1,121 @@
+Imports System.Reflection
+Imports System.Threading
+
+''' <summary>
+''' Drives the program's own main form, its default instance, on a thread of its own as the
+''' program's UI thread. Message boxes and the folder dialog are modal; a timer closes them.
+''' </summary>
+Public Module FormDriver
+
+    Public Sub OnUiThread(scenario As Action)
+        Dim failure As Exception = Nothing
+        Dim uiThread As New Thread(Sub()
+                                       Try
+                                           scenario()
+                                       Catch ex As Exception
+                                           failure = ex
+                                       End Try
+                                   End Sub)
+        uiThread.SetApartmentState(ApartmentState.STA)
+        uiThread.Start()
+        uiThread.Join()
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    ''' <summary>Opens the main form as a new start of the program does, with the saved settings.</summary>
+    Public Function StartProgram() As Sage2GS1Xml.frmMain
+        Sage2GS1Xml.My.MySettings.Default.Reload()
+        Dim form = Sage2GS1Xml.My.MyProject.Forms.frmMain
+        form.Show()
+        Application.DoEvents()
+        Return form
+    End Function
+
+    ''' <summary>Runs the action; the first modal window it opens is accepted, and its text is returned.</summary>
+    Public Function AcceptDialog(action As Action) As String
+        Dim shown As String = Nothing
+        Dim closer As New Windows.Forms.Timer With {.Interval = 100}
+        AddHandler closer.Tick, Sub()
+                                    For Each open As Form In Application.OpenForms
+                                        If open.Modal Then
+                                            closer.Stop()
+                                            Dim textField = open.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                            shown = If(textField Is Nothing, open.Text, textField.GetValue(open))
+                                            open.AcceptButton.PerformClick()
+                                            Exit For
+                                        End If
+                                    Next
+                                End Sub
+        closer.Start()
+        action()
+        closer.Dispose()
+        Return shown
+    End Function
+
+End Module
+
+Public Class SettingsJobs
+
+    <Fact>
+    Public Sub StartFillsTheFieldsFromTheSavedSettings()
+        OnUiThread(Sub()
+                       With Sage2GS1Xml.My.MySettings.Default
+                           .SQLServer = "127.0.0.1,1"
+                           .FTPServer = "127.0.0.1:2"
+                           .FTPUsername = "exporter"
+                           .FTPPassword = "secret"
+                           .XMLPath = "/tmp/exports"
+                           .Save()
+                       End With
+                       Dim form = StartProgram()
+                       Assert.Equal("FENNELIN Invoice Export", form.Text)
+                       Assert.Equal(Today, form.dpDateFrom.Value.Date)
+                       Assert.Equal(Today, form.dpDateTo.Value.Date)
+                       Assert.Equal("127.0.0.1,1", form.edtSQLServer.Text)
+                       Assert.Equal("127.0.0.1:2", form.edtFTPServer.Text)
+                       Assert.Equal("exporter", form.edtFTPUsername.Text)
+                       Assert.Equal("secret", form.edtFTPPassword.Text)
+                       Assert.Equal("/tmp/exports", form.txtPath.Text)
+                       Assert.EndsWith("Settings loaded.", form.txtLog.Text)
+                       form.Close()
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SavedSqlAndFtpSettingsAreThereAfterARestart()
+        OnUiThread(Sub()
+                       Dim form = StartProgram()
+                       form.TabControl1.SelectedTab = form.Settings
+                       form.edtSQLServer.Text = "127.0.0.1,1433"
+                       Assert.Equal("SQL settings saved.", AcceptDialog(AddressOf form.cmdSaveSQL.PerformClick))
+                       form.edtFTPServer.Text = "127.0.0.1:2121"
+                       form.edtFTPUsername.Text = "ftpexport"
+                       form.edtFTPPassword.Text = "pa55"
+                       Assert.Equal("FTP settings saved.", AcceptDialog(AddressOf form.cmdSaveFTP.PerformClick))
+                       form.Close()
+
+                       form = StartProgram()
+                       Assert.Equal("127.0.0.1,1433", form.edtSQLServer.Text)
+                       Assert.Equal("127.0.0.1:2121", form.edtFTPServer.Text)
+                       Assert.Equal("ftpexport", form.edtFTPUsername.Text)
+                       Assert.Equal("pa55", form.edtFTPPassword.Text)
+                       form.Close()
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheChosenFileLocationIsShownAndSaved()
+        Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        OnUiThread(Sub()
+                       Dim form = StartProgram()
+                       form.TabControl1.SelectedTab = form.Settings
+                       form.FBDialog.SelectedPath = folder
+                       AcceptDialog(AddressOf form.Button1.PerformClick)
+                       Assert.Equal(folder, form.txtPath.Text)
+                       form.Close()
+                       Assert.Equal(folder, StartProgram().txtPath.Text)
+                       Sage2GS1Xml.My.MyProject.Forms.frmMain.Close()
+                   End Sub)
+    End Sub
+
+End Class
