@@ -1,24 +1,43 @@
 Imports System.Reflection
 Imports System.Threading
 
+' The tests share the saved settings and one X display: they run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
-''' Drives the program's own main form, its default instance, on a thread of its own as the
-''' program's UI thread. Message boxes and the folder dialog are modal; a timer closes them.
+''' Drives the program's own main form, its default instance, on the tests' UI thread. Message
+''' boxes and the folder dialog are modal; a timer closes them.
 ''' </summary>
 Public Module FormDriver
 
-    Public Sub OnUiThread(scenario As Action)
-        Dim failure As Exception = Nothing
+    Private ReadOnly Scenarios As New Concurrent.BlockingCollection(Of Action)
+    Private ReadOnly UiThread As Thread = StartUiThread()
+
+    ' One thread serves every test, as the program has one UI thread: Mono's WinForms marshals
+    ' BackgroundWorker's completion to the thread that first made a control.
+    Private Function StartUiThread() As Thread
         Dim uiThread As New Thread(Sub()
-                                       Try
+                                       For Each scenario In Scenarios.GetConsumingEnumerable()
                                            scenario()
-                                       Catch ex As Exception
-                                           failure = ex
-                                       End Try
-                                   End Sub)
+                                       Next
+                                   End Sub) With {.IsBackground = True}
         uiThread.SetApartmentState(ApartmentState.STA)
         uiThread.Start()
-        uiThread.Join()
+        Return uiThread
+    End Function
+
+    Public Sub OnUiThread(scenario As Action)
+        Dim failure As Exception = Nothing
+        Dim done As New ManualResetEventSlim
+        Scenarios.Add(Sub()
+                          Try
+                              scenario()
+                          Catch ex As Exception
+                              failure = ex
+                          End Try
+                          done.Set()
+                      End Sub)
+        done.Wait()
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
