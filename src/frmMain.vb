@@ -112,11 +112,11 @@ Public Class frmMain
                     If sAccountLink = "5261" Then 'SHOP RITE
                         If Directory.Exists(sXMLArchivePath & "\SHOPRITE") = False Then Directory.CreateDirectory(sXMLArchivePath & "\SHOPRITE")
                         sFullPathSAOut = sXMLArchivePath & "\SHOPRITE\" & sFilename
-                        sFullPathFTP = "ftp://ftpuser@ftp.invoices.example/ShopriteInvoices/" & sFilename
+                        sFullPathFTP = "ftp://" & My.Settings.FTPServer & "/ShopriteInvoices/" & sFilename
                     ElseIf sAccountLink = "6960" Then 'PICK N PAY
                         If Directory.Exists(sXMLArchivePath & "\PNP") = False Then Directory.CreateDirectory(sXMLArchivePath & "\PNP")
                         sFullPathSAOut = sXMLArchivePath & "\PNP\" & sFilename
-                        sFullPathFTP = "ftp://ftpuser@ftp.invoices.example/Invoices/" & sFilename
+                        sFullPathFTP = "ftp://" & My.Settings.FTPServer & "/Invoices/" & sFilename
                     End If
 
                     Dim DT As DataTable = GetInvoiceDetails(sInvoiceNumber)
@@ -203,7 +203,7 @@ Public Class frmMain
             Dim Request As FtpWebRequest
 
             Request = FtpWebRequest.Create(sFTPPath)
-            Request.Credentials = New NetworkCredential("ftpuser", "YOUR_FTP_PASSWORD")
+            Request.Credentials = New NetworkCredential(My.Settings.FTPUsername, My.Settings.FTPPassword)
             Request.Method = WebRequestMethods.Ftp.UploadFile
 
             ' The whole file is read into memory and sent in one write.
