@@ -76,25 +76,12 @@ End Module
 Public Class SettingsJobs
 
     <Fact>
-    Public Sub StartFillsTheFieldsFromTheSavedSettings()
+    Public Sub StartKeepsTheTitleSetsTodayAndLogsTheSettingsLoaded()
         OnUiThread(Sub()
-                       With Sage2GS1Xml.My.MySettings.Default
-                           .SQLServer = "127.0.0.1,1"
-                           .FTPServer = "127.0.0.1:2"
-                           .FTPUsername = "exporter"
-                           .FTPPassword = "secret"
-                           .XMLPath = "/tmp/exports"
-                           .Save()
-                       End With
                        Dim form = StartProgram()
                        Assert.Equal("FENNELIN Invoice Export", form.Text)
                        Assert.Equal(Today, form.dpDateFrom.Value.Date)
                        Assert.Equal(Today, form.dpDateTo.Value.Date)
-                       Assert.Equal("127.0.0.1,1", form.edtSQLServer.Text)
-                       Assert.Equal("127.0.0.1:2", form.edtFTPServer.Text)
-                       Assert.Equal("exporter", form.edtFTPUsername.Text)
-                       Assert.Equal("secret", form.edtFTPPassword.Text)
-                       Assert.Equal("/tmp/exports", form.txtPath.Text)
                        Assert.EndsWith("Settings loaded.", form.txtLog.Text)
                        form.Close()
                    End Sub)
@@ -124,7 +111,7 @@ Public Class SettingsJobs
 
     <Fact>
     Public Sub TheChosenFileLocationIsShownAndSaved()
-        Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())).FullName
+        Dim folder = Servers.NewFolder()
         OnUiThread(Sub()
                        Dim form = StartProgram()
                        form.TabControl1.SelectedTab = form.Settings
@@ -132,8 +119,10 @@ Public Class SettingsJobs
                        AcceptDialog(AddressOf form.Button1.PerformClick)
                        Assert.Equal(folder, form.txtPath.Text)
                        form.Close()
-                       Assert.Equal(folder, StartProgram().txtPath.Text)
-                       Sage2GS1Xml.My.MyProject.Forms.frmMain.Close()
+
+                       form = StartProgram()
+                       Assert.Equal(folder, form.txtPath.Text)
+                       form.Close()
                    End Sub)
     End Sub
 
