@@ -17,6 +17,10 @@ Public Module FormDriver
     ' BackgroundWorker's completion to the thread that first made a control.
     Private Function StartUiThread() As Thread
         Dim uiThread As New Thread(Sub()
+                                       ' GDI+ opens and closes the display as it starts; Xvfb may reset a
+                                       ' connection made right after that, so WinForms opens its own later.
+                                       Call New Drawing.Bitmap(1, 1).Dispose()
+                                       Thread.Sleep(500)
                                        For Each scenario In Scenarios.GetConsumingEnumerable()
                                            scenario()
                                        Next
