@@ -74,9 +74,9 @@ Public Class frmMain
         If My.Settings.XMLPath = "" Then
             MsgBox("Please set a directory in settings where XML archives and conversion can be done first.", vbCritical)
         Else
-            ' Runs only when the header connector is idle and Upload Only is unchecked; either
+            ' Runs only when both connectors are idle and Upload Only is unchecked; either
             ' failing shows the message in the Else branch.
-            If SQLHeader.QueryExecuterIsIdle And chkUploadOnly.Checked = False Then
+            If SQLHeader.QueryExecuterIsIdle And SQLFooter.QueryExecuterIsIdle And chkUploadOnly.Checked = False Then
 
                 Log("PROCESS STARTED", Color.Black)
 
@@ -108,7 +108,7 @@ Public Class frmMain
                     Dim sFullPathFTP As String = ""
 
                     ' Account link 5261 is sent to the Shoprite folder and 6960 to the PNP folder;
-                    ' any other value leaves both paths empty.
+                    ' an invoice with any other value is skipped.
                     If sAccountLink = "5261" Then 'SHOP RITE
                         If Directory.Exists(sXMLArchivePath & "\SHOPRITE") = False Then Directory.CreateDirectory(sXMLArchivePath & "\SHOPRITE")
                         sFullPathSAOut = sXMLArchivePath & "\SHOPRITE\" & sFilename
@@ -118,6 +118,7 @@ Public Class frmMain
                         sFullPathSAOut = sXMLArchivePath & "\PNP\" & sFilename
                         sFullPathFTP = "ftp://" & My.Settings.FTPServer & "/Invoices/" & sFilename
                     End If
+                    If sFullPathSAOut = "" Then Continue For
 
                     Dim DT As DataTable = GetInvoiceDetails(sInvoiceNumber)
                     Dim sContentOutput As String = ""
@@ -154,9 +155,8 @@ Public Class frmMain
                     sContentOutput += "|"
 
                     'Save Contents to File.
-                    Dim oStream As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(sFullPathSAOut, True)
-                    ' The writer was opened in append mode, so a leftover file with the same name
-                    ' gets this content added after it.
+                    Dim oStream As StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(sFullPathSAOut, False)
+                    ' A leftover file with the same name, kept by a failed upload, is overwritten.
                     oStream.Write(sContentOutput)
                     oStream.Close()
 

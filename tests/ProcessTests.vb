@@ -107,6 +107,50 @@ Public Class ProcessJob
     End Sub
 
     <Fact>
+    Public Sub ReplacesALeftoverFileAndSkipsOtherAccountLinks()
+        OnUiThread(Sub()
+                       Directory.CreateDirectory(Path.Combine(ExportFolder, "SHOPRITE"))
+                       File.WriteAllText(Path.Combine(ExportFolder, "SHOPRITE", "INV1003.csv"), "Left by a failed upload" & Environment.NewLine)
+                       Dim form = StartAgainstServers(Servers.FtpPort)
+                       Process(form, #6/22/2018#, #6/23/2018#)
+                       Dim log = form.txtLog.Text
+                       form.Close()
+
+                       Dim expected = "INV1003|2018-06-22|PO7702|1|600123|FENNEL BULB|FB500|Fennel bulb 500g|Fresh|12|3|8.50|25.50|1|15|3.83|0|||0|SO9004|||" & Environment.NewLine & "|"
+                       Assert.Equal(Text.Encoding.UTF8.GetPreamble().Concat(Text.Encoding.UTF8.GetBytes(expected)),
+                                    File.ReadAllBytes(Path.Combine(Servers.FtpRoot, "ShopriteInvoices", "INV1003.csv")))
+                       Assert.Contains("Creating Files 2 of 2", log)
+                       Assert.Empty(Directory.GetFiles(ExportFolder, "*", SearchOption.AllDirectories))
+                   End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ProcessClickedAgainWhileTheLinesAreFetchedIsRefused()
+        OnUiThread(Sub()
+                       Dim form = StartAgainstServers(Servers.FtpPort)
+                       Dim shown As String = Nothing
+                       ' The second click comes while the program waits for the first invoice's lines.
+                       AddHandler form.txtLog.TextChanged, Sub()
+                                                               If shown Is Nothing AndAlso form.txtLog.Text.EndsWith("Creating Files 1 of 3") Then
+                                                                   shown = ""
+                                                                   form.BeginInvoke(Sub()
+                                                                                        form.dpDateFrom.Value = #6/19/2018#
+                                                                                        form.dpDateTo.Value = #6/19/2018#
+                                                                                        shown = AcceptDialog(AddressOf form.cmdProcess.PerformClick)
+                                                                                    End Sub)
+                                                               End If
+                                                           End Sub
+                       Process(form, #6/20/2018#, #6/22/2018 11:00:00 PM#)
+                       Dim log = form.txtLog.Text
+                       form.Close()
+
+                       Assert.Equal("A SQL request is still open. please wait or restart the application.", shown)
+                       Assert.Contains("Creating Files 3 of 3", log)
+                       Assert.DoesNotContain("Found 1 object/s", log)
+                   End Sub)
+    End Sub
+
+    <Fact>
     Public Sub RefusesWithoutAFileLocationOrWithUploadOnly()
         OnUiThread(Sub()
                        Dim form = StartAgainstServers(Servers.FtpPort)
