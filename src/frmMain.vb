@@ -54,6 +54,8 @@ Public Class frmMain
     Private Sub cmdSaveSQL_Click(sender As Object, e As EventArgs) Handles cmdSaveSQL.Click
         With My.Settings
             .SQLServer = edtSQLServer.Text
+            SQLHeader.SetConnectionString(.SQLServer, .SQLUsername, .SQLPassword, "FENNELIN")
+            SQLFooter.SetConnectionString(.SQLServer, .SQLUsername, .SQLPassword, "FENNELIN")
         End With
         My.Settings.Save()
         MsgBox("SQL settings saved.", vbOKOnly + vbInformation, "Saved")
