@@ -210,12 +210,9 @@ Public Class frmMain
 
             ' The whole file is read into memory and sent in one write.
             Dim FileNameBytes As Byte() = File.ReadAllBytes(sFileName)
-            Dim RequestStream As System.IO.Stream
-
-            RequestStream = Request.GetRequestStream()
-            RequestStream.Write(FileNameBytes, 0, FileNameBytes.Length)
-            RequestStream.Close()
-            RequestStream.Dispose()
+            Using RequestStream As System.IO.Stream = Request.GetRequestStream()
+                RequestStream.Write(FileNameBytes, 0, FileNameBytes.Length)
+            End Using
 
             Log("Upload Done... ", Color.Green)
 
