@@ -18,7 +18,6 @@ Public Class frmMain
             ' the Catch then leaves the designer title unchanged.
             Dim currentVersion As Version = ApplicationDeployment.CurrentDeployment.CurrentVersion
             Me.Text = "FENNELIN Invoice Export V" & currentVersion.Major & "." & currentVersion.Minor & "." & currentVersion.Build & "." & currentVersion.Revision & " (25 June 2018)"
-            currentVersion = Nothing
         Catch ex As Exception
             '--- nada!
         End Try
