@@ -208,9 +208,9 @@ Public Class frmMain
             Request.Method = WebRequestMethods.Ftp.UploadFile
 
             ' The whole file is read into memory and sent in one write.
-            Dim FileNameBytes As Byte() = File.ReadAllBytes(sFileName)
-            Using RequestStream As System.IO.Stream = Request.GetRequestStream()
-                RequestStream.Write(FileNameBytes, 0, FileNameBytes.Length)
+            Dim FileBytes As Byte() = File.ReadAllBytes(sFileName)
+            Using RequestStream As Stream = Request.GetRequestStream()
+                RequestStream.Write(FileBytes, 0, FileBytes.Length)
             End Using
 
             Log("Upload Done... ", Color.Green)
